@@ -1,4 +1,4 @@
-Imports MilaLia.Core.Web.Style
+Imports InovarMais.Core.Web.Style
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common.Resources
 Imports System.Drawing

@@ -1,4 +1,4 @@
-Imports MilaLia.Core.Web.Style
+Imports InovarMais.Core.Web.Style
 Imports Gizmox.WebGUI.Forms.CheckBox
 Imports Gizmox.WebGUI.Forms
 Imports System.Drawing

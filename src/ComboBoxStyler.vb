@@ -1,4 +1,4 @@
-Imports MilaLia.Core.Web.Style
+Imports InovarMais.Core.Web.Style
 
 Imports Gizmox.WebGUI.Forms.ComboBox
 Imports Gizmox.WebGUI.Forms

@@ -3,14 +3,14 @@ Imports EnsinoBasico
 Imports EnsinoBasico.UiExtensions
 Imports Gizmox.WebGUI.Common.Resources
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioAlunos.EmbeddedResources
-Imports GalmelioDal
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioServices
-Imports GalmelioServices.DALDTOs
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioServices.GLOBAL_
+Imports InovarAlunos.EmbeddedResources
+Imports InovarDal
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarServices
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.GLOBAL_
 Imports System.Drawing
 Imports Utils = EnsinoBasico.Utils
 
@@ -30,11 +30,11 @@ Public Class ComportamentosAlunoMatricula
     Dim _pkAluno As Integer
     Dim _pkDisciplina As Integer
     Dim _edicaoAtiva As Boolean
-    Dim _appItem As GalmelioMais.Core.Shared.AppItem
+    Dim _appItem As InovarMais.Core.Shared.AppItem
     Dim _disciplina As String
 #End Region
 
-    Public Sub PopulateForm(appItem As GalmelioMais.Core.Shared.AppItem, pkTurma As Int32, pkProfessor As Int32, pkMatricula As Int32, pkAluno As Integer, pkDisciplina As Integer, edicaoAtiva As Boolean, appConfig As MyApplicationHelper, isDT As Boolean, pkLinhaMatricula As Int32, disciplina As String, Optional onComportamentoEnviadoEmail As Action = Nothing)
+    Public Sub PopulateForm(appItem As InovarMais.Core.Shared.AppItem, pkTurma As Int32, pkProfessor As Int32, pkMatricula As Int32, pkAluno As Integer, pkDisciplina As Integer, edicaoAtiva As Boolean, appConfig As MyApplicationHelper, isDT As Boolean, pkLinhaMatricula As Int32, disciplina As String, Optional onComportamentoEnviadoEmail As Action = Nothing)
         _appItem = appItem
 
         'População do form

@@ -2,7 +2,7 @@ Imports EnsinoBasico
 Imports Gizmox.WebGUI.Forms
 
 Public Class JMotivoBasico
-    Inherits MilaLia.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Public Event GravouDados()
 

@@ -1,6 +1,6 @@
 Imports System.Reflection
 Imports Gizmox.WebGUI.Common.Resources
-Imports MilaLia.Core.Extensions
+Imports InovarMais.Core.Extensions
 
 Class MyResources
     Private Shared ass As Assembly = Assembly.GetExecutingAssembly

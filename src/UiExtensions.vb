@@ -5,6 +5,8 @@ Imports InovarMais.Core.Extensions
 Imports InovarMais.Core.Extensions.Data
 Imports System.IO
 Imports System.Runtime.CompilerServices
+Namespace Global.EnsinoBasico
+
 Public Module UiExtensions
 
 #Region "Cast Classes"
@@ -1506,3 +1508,5 @@ Public Module UiExtensions
     End Function
 
 End Module
+
+End Namespace

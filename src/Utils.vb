@@ -1,7 +1,9 @@
-Imports MilaLia.Core
-Imports MilaLia.Core.Extensions
-Imports TalroZo.EnsinoBasico
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
+Imports InovarServices.EnsinoBasico
 Imports System.Drawing
+
+Namespace Global.EnsinoBasico
 
 Public Class Utils
 
@@ -342,7 +344,7 @@ Public Class Utils
     End Function
 
     Public Shared Function DaNomeMes(mes As Integer, Optional abreviatura As Boolean = False) As String
-        Dim service = New TalroZo.GLOBAL_.UtilService()
+        Dim service = New InovarServices.GLOBAL_.UtilService()
 
         Return service.DaNomeMes(mes, abreviatura)
     End Function
@@ -364,7 +366,7 @@ Public Class Utils
         ' Gives text such as "quinta-feira, 5 de " followed by the month name and the year.
         If colocaDiaSemana Then diaSemana = DaDiaSemana(CInt(data.DayOfWeek), False) + ", "
 
-        Dim service = New TalroZo.GLOBAL_.UtilService()
+        Dim service = New InovarServices.GLOBAL_.UtilService()
         Dim mes = service.DaNomeMes(data.Month, False)
         Return diaSemana & data.Day & " de " & mes & " de " & data.Year
     End Function
@@ -463,7 +465,7 @@ Public Class Utils
 
         ' Lesson times with an empty start are skipped. The start time is the row ID, so two
         ' lessons starting at the same time share one ID.
-        For Each item In (From x As TalroZo.DALDTOs.DTOTempoLectivoTurma In New TalroZo.EnsinoBasico.TurmaServiceNovoLayout().DaTemposLectivosTurma(pkTurma, False) Where x.HoraInicio <> "")
+        For Each item In (From x As InovarServices.DALDTOs.DTOTempoLectivoTurma In New InovarServices.EnsinoBasico.TurmaServiceNovoLayout().DaTemposLectivosTurma(pkTurma, False) Where x.HoraInicio <> "")
             dt.Rows.Add(item.HoraInicio, item.HoraInicio + " - " + item.HoraTermo, item.HoraInicio, item.HoraTermo)
         Next
         dt.AcceptChanges()
@@ -487,7 +489,7 @@ Public Class Utils
         ' stored as a string, like the other IDs.
         dt.Rows.Add(extavalue, extraDisplay, "", "")
 
-        For Each item In (From x As TalroZo.DALDTOs.DTOTempoLectivoTurma In New TalroZo.EnsinoBasico.TurmaServiceNovoLayout().DaTemposLectivosTurma(pkTurma, False) Where x.HoraInicio <> "")
+        For Each item In (From x As InovarServices.DALDTOs.DTOTempoLectivoTurma In New InovarServices.EnsinoBasico.TurmaServiceNovoLayout().DaTemposLectivosTurma(pkTurma, False) Where x.HoraInicio <> "")
             dt.Rows.Add(item.HoraInicio, item.HoraInicio + " - " + item.HoraTermo, item.HoraInicio, item.HoraTermo)
         Next
         dt.AcceptChanges()
@@ -496,7 +498,7 @@ Public Class Utils
     End Sub
 
     Public Shared Function Empty(value As Object) As Boolean
-        Dim service = New TalroZo.GLOBAL_.UtilService()
+        Dim service = New InovarServices.GLOBAL_.UtilService()
         Return service.Empty(value)
     End Function
 
@@ -530,7 +532,7 @@ Public Class Utils
     End Function
 
     Public Shared Function BIValido(bi As String, digito As Integer, validarDigito As Boolean) As Boolean
-        Dim service = New TalroZo.GLOBAL_.UtilService()
+        Dim service = New InovarServices.GLOBAL_.UtilService()
         Dim boo_BadBi As Integer
 
         Dim str_Bi As String = Trim(bi)
@@ -644,13 +646,13 @@ Public Class Utils
     End Function
 
     Public Shared Function EData(data As String) As Boolean
-        Dim service = New TalroZo.GLOBAL_.UtilService()
+        Dim service = New InovarServices.GLOBAL_.UtilService()
 
         Return service.EData(data)
     End Function
 
     Public Shared Function EHora(ByRef hora As String) As Boolean
-        Dim service = New TalroZo.GLOBAL_.UtilService()
+        Dim service = New InovarServices.GLOBAL_.UtilService()
 
         Return service.EHora(hora)
     End Function
@@ -665,7 +667,7 @@ Public Class Utils
     End Function
 
     Public Shared Function VerificaNivelEnsino(pkAno As Integer) As Dictionary(Of NivelEnsino, Boolean)
-        Dim service As New TalroZo.EnsinoBasico.TurmaServiceNovoLayout()
+        Dim service As New InovarServices.EnsinoBasico.TurmaServiceNovoLayout()
         Return service.VerificaNivelPeloAno(pkAno)
     End Function
 
@@ -803,7 +805,7 @@ Public Class Utils
     End Function
 
     Public Shared Function GetUserAndIp(user As String, ip As String) As String
-        Return TalroZo.EnsinoBasico.UtilService.BuildBySubSonic(user, ip, 50)
+        Return InovarServices.EnsinoBasico.UtilService.BuildBySubSonic(user, ip, 50)
     End Function
 
     Friend Shared Function GetMainSituationBetweenRegistryAndDiscipline(sitMatriculaId As Integer) As SituacaoAlunoPrimaria
@@ -881,3 +883,5 @@ Public Class Utils
     End Enum
 
 End Class
+
+End Namespace

@@ -4,7 +4,7 @@
 # screen and keys, reading commands from the terminal or a piped file.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-export MONO_IOMAP=all LANG=pt_PT.UTF-8 GIZMOX_DOWNLOADS="${GIZMOX_DOWNLOADS:-$PWD/downloads}"
+export MONO_IOMAP=all GIZMOX_DOWNLOADS="${GIZMOX_DOWNLOADS:-$PWD/downloads}"
 bash scripts/db.sh inovar
 [ -f example/bin/Debug/net48/Example.exe ] || dotnet build AcoesDisciplinares.sln -nologo -v q -clp:ErrorsOnly >&2
 mkdir -p mail "$GIZMOX_DOWNLOADS"
@@ -13,4 +13,4 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/2525) 2>/dev/null; then
   sink=$!
   trap 'kill $sink 2>/dev/null' EXIT
 fi
-mono example/bin/Debug/net48/Example.exe "$@"
+LANG=pt_PT.UTF-8 mono example/bin/Debug/net48/Example.exe "$@"

@@ -18,6 +18,8 @@ Public Module Program
     Private ReadOnly Keys As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
     Function Main(args As String()) As Integer
+        ' The school application runs under the Portuguese culture (dates are dd-mm-aaaa).
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
         If args.Length = 0 Then
             Console.WriteLine("Usage: Example aluno|turma|relator|comportamentos|registo [key=value ...]")
             Return 1

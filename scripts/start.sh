@@ -13,4 +13,4 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/2525) 2>/dev/null; then
   sink=$!
   trap 'kill $sink 2>/dev/null' EXIT
 fi
-LANG=pt_PT.UTF-8 mono example/bin/Debug/net48/Example.exe "$@"
+mono example/bin/Debug/net48/Example.exe "$@"

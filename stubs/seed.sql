@@ -165,7 +165,7 @@ INSERT INTO comportamento (id, matricula_id, professor_id, disciplina_id, app_it
 (6, 1, 1, 1, 2, '2026-01-20', '08:30', '09:20', 'Faltou ao respeito à professora.', 4, 'Grave', false, false, true, NULL, 1),
 (7, 5, 2, 2, 2, '2026-11-04', '09:20', '10:10', 'Usou o telemóvel e recusou entregá-lo.', 4, 'Grave', false, false, true, NULL, 4);
 
--- 1: teacher 1 (class director of 8º A, coordinator), every flag on.
+-- 1: teacher 1 (class director of 8º A, coordinator), every permission on (and not limited to consulting).
 -- 2: teacher 2, few flags (consults, creates; cannot edit or delete).
 INSERT INTO utilizador (id, nome, tipo, professor_id, coordenador_escola,
     acoes_disc_aluno_controlo_total, acoes_disc_aluno_turma_controlo_total, acoes_disc_aluno_turma_apenas_consulta,
@@ -174,7 +174,7 @@ INSERT INTO utilizador (id, nome, tipo, professor_id, coordenador_escola,
     comport_aluno_add_edit_controlo_total, comport_aluno_matric_controlo_total, pesquisa_docentes_controlo_total,
     p_criar, p_editar, p_apagar) VALUES
 (1, 'ana.costa', 1, 1, true,
-    true, true, true,
+    true, true, false,
     true, true,
     true, true, true, true,
     true, true, true,

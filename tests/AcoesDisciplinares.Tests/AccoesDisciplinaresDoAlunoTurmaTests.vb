@@ -24,7 +24,6 @@ Public Class AccoesDisciplinaresDoAlunoTurmaTests
 
     <Fact>
     Public Sub ListsTheEnrolmentAndCreatesEditsAndDeletes()
-        InovarDal.Db.Execute("UPDATE utilizador SET acoes_disc_aluno_turma_apenas_consulta = false WHERE id = 1")
         Dim grid = Open(1, True, True)
         Assert.Equal({"PD-2026/004", "PD-2026/001"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
         ' Host form 1000 wide: 15.5% and 26.1% of it, the buttons after the first column.
@@ -53,7 +52,8 @@ Public Class AccoesDisciplinaresDoAlunoTurmaTests
 
     <Fact>
     Public Sub ButtonsAndDoubleClickFollowTheirPermissions()
-        ' Seed user 1 only consults here: no buttons, and the editor opens read-only.
+        ' Only consulting here: no buttons, and the editor opens read-only.
+        InovarDal.Db.Execute("UPDATE utilizador SET acoes_disc_aluno_turma_apenas_consulta = true WHERE id = 1")
         Dim grid = Open(1, True, True)
         Assert.False(Botao("btnNew").Visible OrElse Botao("btnDel").Visible)
         grid.PerformCellDoubleClick(0, 0)
@@ -66,7 +66,7 @@ Public Class AccoesDisciplinaresDoAlunoTurmaTests
         Assert.Equal(1, Application.OpenForms.Count)
 
         ' SetConf without PEditar removes double-click editing too.
-        InovarDal.Db.Execute("UPDATE utilizador SET p_editar = false WHERE id = 1")
+        InovarDal.Db.Execute("UPDATE utilizador SET p_editar = false, acoes_disc_aluno_turma_apenas_consulta = false WHERE id = 1")
         grid = Open(1, True, True)
         grid.PerformCellDoubleClick(0, 0)
         Assert.Equal(1, Application.OpenForms.Count)

@@ -332,8 +332,8 @@ Public Class AccoesDisciplinaresDoRelator
 
         _service.ApagaRegistoDisciplinar(item.PK_RegistoDisciplinar, Me.GetCallerIP(), _appConfig.User_Nome)
 
-        DGV.Rows.Remove(DGV.CurrentRow)
-        DGV.Update()
+        ' Reloaded, so the count, the combos and the export no longer hold the deleted record.
+        GetRegistos()
         ' Stays disabled until the next cell click re-enables it.
         btnDelete.Enabled = False
     End Sub

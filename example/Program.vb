@@ -50,6 +50,7 @@ Public Module Program
             Case "comportamentos"
                 Dim screen As New AcoesDisciplinares.ComportamentosAlunoMatricula
                 Host(screen, "Comportamentos")
+                screen.SetConf(Acesso(Key("user", 1)))
                 Dim disciplina As Integer = Key("disciplina", 0)
                 Dim nome = InovarDal.Db.Scalar("SELECT nome FROM disciplina WHERE id = @p0", disciplina)
                 screen.PopulateForm(appItem, Key("turma", 0), professor, Key("matricula", 0), Key("aluno", 0), disciplina, True, app,

@@ -98,6 +98,17 @@ Namespace Forms
         Inherits TextBoxBase
 
         Public Property Mask As String = ""
+
+        ' Nothing typed: the browser sends the mask's literals, each input position as a blank ("  :  ").
+        Public Overrides Property Text As String
+            Get
+                If MyBase.Text <> "" OrElse Mask = "" Then Return MyBase.Text
+                Return System.Text.RegularExpressions.Regex.Replace(Mask, "[#09LlAaC&?]", " ")
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+            End Set
+        End Property
     End Class
 
     ' Client-side validation rule of a text box; only built and handed around.

@@ -461,7 +461,7 @@ Namespace Host
                 Return If(TypeOf value Is Boolean AndAlso CBool(value), "[x]", "[ ]")
             End If
             If value Is Nothing OrElse TypeOf value Is DBNull Then Return ""
-            If TypeOf value Is ResourceHandle Then Return "[img]"
+            If TypeOf value Is ResourceHandle Then Return "[img " & value.ToString() & "]"
             Return OneLine(ValueText(value), MaxCell)
         End Function
 

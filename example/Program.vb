@@ -79,7 +79,7 @@ Public Module Program
     ''' PopulateForm, as in the larger application.
     ''' </summary>
     Public Sub Host(screen As Control, title As String)
-        Dim form As New Form With {.Text = title, .Size = New Size(1000, 700)}
+        Dim form As New InovarMais.Core.Web.FormBase With {.Text = title, .Size = New Size(1000, 700)}
         screen.Dock = DockStyle.Fill
         form.Controls.Add(screen)
         form.ShowDialog()

@@ -570,7 +570,7 @@ Public Class Utils
 
         If toDo.Count() = 0 Then Return False
 
-        MyMsg.W(From x In toDo Select x.Item2, vbNewLine)
+        MyMsg.W((From x In toDo Select x.Item2), vbNewLine)
         Return True
     End Function
 
@@ -579,7 +579,7 @@ Public Class Utils
         Dim validations = From x In values Where x.Value
         If validations.Count() = 0 Then Return False
 
-        MyMsg.W(From x In validations Select x.Key, vbNewLine)
+        MyMsg.W((From x In validations Select x.Key), vbNewLine)
         Return True
     End Function
 

@@ -388,7 +388,7 @@ Namespace Host
             ElseIf TypeOf c Is CheckBox Then
                 state = If(DirectCast(c, CheckBox).Checked, "[x] ", "[ ] ") & Quote(c.Text)
             ElseIf TypeOf c Is Button Then
-                state = "button " & Quote(c.Text)
+                state = "button " & Quote(c.Text) & If(String.IsNullOrEmpty(c.CustomTemplate), "", " {" & c.CustomTemplate & "}")
             ElseIf TypeOf c Is MaskedTextBox Then
                 state = "masked " & Quote(c.Text)
             ElseIf TypeOf c Is TextBoxBase Then

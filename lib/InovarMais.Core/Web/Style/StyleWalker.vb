@@ -2,7 +2,8 @@ Namespace Web.Style
 
     ''' <summary>
     ''' Styles a form or user control and every control under it with the stylers of the root's own
-    ''' assembly: each control gets the styler whose type is the nearest in its inheritance chain.
+    ''' assembly (a plain user control of another assembly, such as a module's screen in a host form,
+    ''' brings its own): each control gets the styler whose type is the nearest in its inheritance chain.
     ''' </summary>
     Friend Module StyleWalker
 
@@ -12,16 +13,14 @@ Namespace Web.Style
         Private ReadOnly stylersByAssembly As New Dictionary(Of [Assembly], Dictionary(Of Type, IStyle))
 
         Friend Sub StyleTree(ByVal root As Control)
-            Dim stylers = GetStylers(root.GetType().Assembly)
-            If stylers.Count = 0 Then Exit Sub
-
-            StyleControl(root, root, stylers)
+            StyleControl(root, root, GetStylers(root.GetType().Assembly))
         End Sub
 
         Private Sub StyleControl(ByVal c As Control, ByVal root As Control, ByVal stylers As Dictionary(Of Type, IStyle))
             If IsIgnored(c) Then Exit Sub
             ' A nested UserControlBase styles itself when its own Load runs.
             If c IsNot root AndAlso TypeOf c Is Web.UserControlBase Then Exit Sub
+            If TypeOf c Is UserControl AndAlso c.GetType().Assembly IsNot root.GetType().Assembly Then stylers = GetStylers(c.GetType().Assembly)
 
             Dim styler = FindStyler(c.GetType(), stylers)
             If styler IsNot Nothing Then

@@ -174,26 +174,13 @@ Namespace Forms
     End Class
 
     Public Class ControlCollection
-        Implements IEnumerable(Of Control)
+        Inherits ItemList(Of Control)
 
         Private ReadOnly _owner As Control
-        Private ReadOnly _items As New List(Of Control)
 
         Public Sub New(ByVal owner As Control)
             _owner = owner
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As Control
-            Get
-                Return _items(index)
-            End Get
-        End Property
 
         ' Sets Parent; under a shown form the added UserControls get their Load.
         Public Sub Add(ByVal value As Control)
@@ -221,14 +208,6 @@ Namespace Forms
 
         Friend Function ToArray() As Control()
             Return _items.ToArray()
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator(Of Control) Implements IEnumerable(Of Control).GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _items.GetEnumerator()
         End Function
     End Class
 

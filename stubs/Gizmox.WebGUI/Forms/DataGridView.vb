@@ -74,28 +74,15 @@ Namespace Forms
     End Class
 
     Public Class DataGridViewColumnCollection
-        Implements IEnumerable(Of DataGridViewColumn)
+        Inherits ItemList(Of DataGridViewColumn)
 
         Private ReadOnly _grid As DataGridView
-        Private ReadOnly _items As New List(Of DataGridViewColumn)
 
         Friend Sub New(ByVal grid As DataGridView)
             _grid = grid
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As DataGridViewColumn
-            Get
-                Return _items(index)
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal columnName As String) As DataGridViewColumn
+        Default Public Overloads ReadOnly Property Item(ByVal columnName As String) As DataGridViewColumn
             Get
                 Return _items.FirstOrDefault(Function(c) String.Equals(c.Name, columnName, StringComparison.OrdinalIgnoreCase))
             End Get
@@ -122,14 +109,6 @@ Namespace Forms
 
         Public Function IndexOf(ByVal column As DataGridViewColumn) As Integer
             Return _items.IndexOf(column)
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator(Of DataGridViewColumn) Implements IEnumerable(Of DataGridViewColumn).GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _items.GetEnumerator()
         End Function
     End Class
 
@@ -252,26 +231,13 @@ Namespace Forms
     End Class
 
     Public Class DataGridViewRowCollection
-        Implements IEnumerable(Of DataGridViewRow)
+        Inherits ItemList(Of DataGridViewRow)
 
         Private ReadOnly _grid As DataGridView
-        Private ReadOnly _items As New List(Of DataGridViewRow)
 
         Friend Sub New(ByVal grid As DataGridView)
             _grid = grid
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As DataGridViewRow
-            Get
-                Return _items(index)
-            End Get
-        End Property
 
         ' A new row with every cell Nothing; returns its index.
         Public Function Add() As Integer
@@ -326,74 +292,22 @@ Namespace Forms
             row.Attach(_grid)
             Return _items.Count - 1
         End Function
-
-        Public Function GetEnumerator() As IEnumerator(Of DataGridViewRow) Implements IEnumerable(Of DataGridViewRow).GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
     End Class
 
     Public Class DataGridViewSelectedRowCollection
-        Implements IEnumerable(Of DataGridViewRow)
-
-        Private ReadOnly _items As List(Of DataGridViewRow)
+        Inherits ItemList(Of DataGridViewRow)
 
         Public Sub New(ByVal rows As IEnumerable(Of DataGridViewRow))
-            _items = rows.ToList()
+            _items.AddRange(rows)
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As DataGridViewRow
-            Get
-                Return _items(index)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of DataGridViewRow) Implements IEnumerable(Of DataGridViewRow).GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
     End Class
 
     Public Class DataGridViewSelectedCellCollection
-        Implements IEnumerable(Of DataGridViewCell)
-
-        Private ReadOnly _items As List(Of DataGridViewCell)
+        Inherits ItemList(Of DataGridViewCell)
 
         Public Sub New(ByVal cells As IEnumerable(Of DataGridViewCell))
-            _items = cells.ToList()
+            _items.AddRange(cells)
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As DataGridViewCell
-            Get
-                Return _items(index)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of DataGridViewCell) Implements IEnumerable(Of DataGridViewCell).GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
     End Class
 
     ' RowIndex is -1 for a column header.

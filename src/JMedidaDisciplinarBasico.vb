@@ -69,6 +69,7 @@ Public Class JMedidaDisciplinarBasico
 
         If pena.PK_PenaDisciplinar > 0 Then
             Me.sReg.ApagaMedidaDisciplinar(pena.PK_PenaDisciplinar)
+            RaiseEvent GravouDados()
         End If
 
         Me.DGMedidaDisciplinar.Rows.Remove(Me.DGMedidaDisciplinar.CurrentRow)
@@ -144,7 +145,7 @@ Public Class JMedidaDisciplinarBasico
 
             Me.sReg.GravaPenaDisciplinar(medidasGravar, _idEscola)
 
-            ' Raised only when something was actually sent to the service.
+            ' Raised when something was sent to the service, as a delete does.
             RaiseEvent GravouDados()
 
             Me.Cursor = Cursors.Default

@@ -58,6 +58,7 @@ Public Class JMotivoBasico
         Dim Motivo As InovarServices.DALDTOs.DTOMotivoDisciplinar = DGMotivo.CurrentRow.Tag
         If Motivo.PK_MotivoDisciplinar > 0 Then
             sReg.ApagaMotivoDisciplinar(Motivo.PK_MotivoDisciplinar)
+            RaiseEvent GravouDados()
         End If
         DGMotivo.Rows.Remove(DGMotivo.CurrentRow)
         DGMotivo.Update()
@@ -119,8 +120,8 @@ Public Class JMotivoBasico
         'Alterações à BD
         If lMotivosAlterados.Any Then
             Me.Cursor = Cursors.WaitCursor
-            ' The whole list is sent, not just the changed rows. Nothing is sent and no event is
-            ' raised when nothing changed.
+            ' The whole list is sent, not just the changed rows. Nothing is sent when nothing
+            ' changed; a delete has already raised the event.
             sReg.GravaMotivoDisciplinar(lMotivosBD, _idEscola)
             RaiseEvent GravouDados()
             Me.Cursor = Cursors.Default

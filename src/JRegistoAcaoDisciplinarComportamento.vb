@@ -220,7 +220,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
 #Region "BtNovo"
     Private Sub BtNovoMotivo_Click(sender As Object, e As EventArgs) Handles BtNovoMotivo.Click
         Dim form As New JMotivoBasico
-        ' Reloads the combo after a new motive is saved in the child form.
+        ' Reloads the combo after a motive is saved or deleted in the child form.
         AddHandler form.GravouDados, AddressOf PreencheComboMotivo
         form.PopulateForm(_appConfig.Escola_ID)
         form.ShowDialog()

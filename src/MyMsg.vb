@@ -33,10 +33,10 @@ Namespace Global.EnsinoBasico
         End Sub
 
         ''' <summary>
-        ''' An optional date: the callback gets dd-mm-aaaa, or "" when the date is cleared.
+        ''' A required date: the callback gets dd-mm-aaaa; an invalid one is refused by JInsereData.
         ''' </summary>
         Public Shared Sub [Date](ByVal onPicked As Action(Of String))
-            [Date](False, "", onPicked)
+            [Date](True, "", onPicked)
         End Sub
 
         Public Shared Sub [Date](ByVal obrigatoria As Boolean, ByVal data As String, ByVal onPicked As Action(Of String))

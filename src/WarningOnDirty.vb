@@ -54,8 +54,6 @@ Namespace Global.EnsinoBasico
                 AddHandler CType(c, ComboBox).SelectedIndexChanged, AddressOf OnEdit
             ElseIf TypeOf c Is MonthCalendar Then
                 AddHandler CType(c, MonthCalendar).ValueChanged, AddressOf OnEdit
-            ElseIf TypeOf c Is DateTimePicker Then
-                AddHandler CType(c, DateTimePicker).ValueChanged, AddressOf OnEdit
             ElseIf TypeOf c Is DataGridView Then
                 AddHandler CType(c, DataGridView).CellEndEdit, AddressOf OnEdit
             End If

@@ -197,6 +197,7 @@ Public Class JRegistoAcaoDisciplinarComportamentoTests
         Answer("btnDel")
         Answer("BtSim")
         Assert.Equal(0L, Db("SELECT count(*) FROM motivo_disciplinar WHERE id = 4"))
+        Assert.DoesNotContain(cmbTipo.Items.Cast(Of Object), Function(i) cmbTipo.GetItemText(i).StartsWith("M04"))
 
         ' The measure list is its own code: same refusal, and an edit reaches the combo.
         Find(Of Button)(ed, "BtNovaMedida").PerformClick()
@@ -207,6 +208,11 @@ Public Class JRegistoAcaoDisciplinarComportamentoTests
         Answer("BtGravar")
         Dim cmbMedida = Find(Of ComboBox)(ed, "CmbMedida")
         Assert.Equal("P01 » Advertência escrita", cmbMedida.GetItemText(cmbMedida.Items(1)))
+        Find(Of Button)(ed, "BtNovaMedida").PerformClick()
+        Find(Of DataGridView)(Active, "DGMedidaDisciplinar").PerformCellClick(0, 3)
+        Answer("btnDel")
+        Answer("BtSim")
+        Assert.DoesNotContain(cmbMedida.Items.Cast(Of Object), Function(i) cmbMedida.GetItemText(i).StartsWith("P04"))
     End Sub
 
     <Fact>
@@ -285,6 +291,11 @@ Public Class JRegistoAcaoDisciplinarComportamentoTests
 
         Find(Of Button)(ed, "btnSave").PerformClick()
         Assert.Equal(2, Db("SELECT id FROM comportamento WHERE registo_disciplinar_id = 2"))
+
+        ' Behaviour 2 now belongs to record 2, so record 3 is offered only the freed behaviour 1.
+        ed = OpenEditor(3, Example.Program.SignIn(1))
+        Find(Of Button)(ed, "btnAddComportamentos").PerformClick()
+        Assert.Equal({1}, Find(Of DataGridView)(Active, "dg").Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.Tag, InovarServices.DALDTOs.DTOComportamentoAluno).Pk_MatriculaComportamentoAluno))
     End Sub
 
 End Class

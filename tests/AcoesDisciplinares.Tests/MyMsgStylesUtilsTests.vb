@@ -75,6 +75,8 @@ Public Class MyMsgStylesUtilsTests
         Assert.Null(Active)
 
         MyMsg.Date(Sub(d) got = d)
+        Assert.False(Find(Of Button)(Active, "btnDel").Visible)
+        MyMsg.Date(False, "", Sub(d) got = d)
         Answer("btnDel")
         Assert.Equal("", got)
     End Sub

@@ -66,10 +66,10 @@ Namespace GLOBAL_
             Return Comportamentos("WHERE c.matricula_id = @p0 AND c.app_item = @p1 ORDER BY c.data DESC, c.hora_inicio DESC, c.id DESC", pkMatricula, appItem)
         End Function
 
-        ''' <summary>The enrolment's records forwarded to school management, less those in idsToIgnore.</summary>
+        ''' <summary>The enrolment's records forwarded to school management that no action holds, less those in idsToIgnore.</summary>
         Public Function GetComportamentosAlunoConhecimentoDirecao(appItem As AppItem, pkMatricula As Integer, idsToIgnore As List(Of Integer)) As List(Of DTOComportamentoAluno)
             Dim ignorar As Integer() = If(idsToIgnore Is Nothing, New Integer() {}, idsToIgnore.ToArray())
-            Return Comportamentos("WHERE c.matricula_id = @p0 AND c.app_item = @p1 AND c.conhecimento_direcao AND NOT (c.id = ANY(@p2)) " &
+            Return Comportamentos("WHERE c.matricula_id = @p0 AND c.app_item = @p1 AND c.conhecimento_direcao AND c.registo_disciplinar_id IS NULL AND NOT (c.id = ANY(@p2)) " &
                                   "ORDER BY c.data DESC, c.hora_inicio DESC, c.id DESC", pkMatricula, appItem, ignorar)
         End Function
 

@@ -62,28 +62,8 @@ Namespace Forms
         End Sub
     End Class
 
-    ' Setting a different Value raises ValueChanged.
     Public Class DateTimePicker
         Inherits Control
-
-        Private _value As Date = Date.Now
-
-        Public Event ValueChanged As EventHandler
-
-        Public Property Value As Date
-            Get
-                Return _value
-            End Get
-            Set(ByVal value As Date)
-                If value = _value Then Return
-                _value = value
-                OnValueChanged(EventArgs.Empty)
-            End Set
-        End Property
-
-        Protected Overridable Sub OnValueChanged(ByVal e As EventArgs)
-            RaiseEvent ValueChanged(Me, e)
-        End Sub
     End Class
 
     Public Class ToolTip
@@ -105,7 +85,6 @@ Namespace Forms
 
         Public Property Multiselect As Boolean
         Public ReadOnly Property Files As New List(Of HttpPostedFileHandle)
-        Public ReadOnly Property IsOpen As Boolean
 
         Public Event FileOk As CancelEventHandler
 
@@ -117,13 +96,11 @@ Namespace Forms
         End Property
 
         Public Function ShowDialog() As DialogResult
-            _IsOpen = True
             _current = Me
             Return DialogResult.None
         End Function
 
         Public Sub PerformFileOk(ByVal paths As IEnumerable(Of String))
-            _IsOpen = False
             If _current Is Me Then _current = Nothing
             Files.Clear()
             For Each p As String In paths

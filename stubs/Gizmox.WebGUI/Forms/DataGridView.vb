@@ -130,14 +130,6 @@ Namespace Forms
             End Get
         End Property
 
-        Public ReadOnly Property OwningColumn As DataGridViewColumn
-            Get
-                Dim g As DataGridView = OwningRow.DataGridView
-                If g Is Nothing OrElse ColumnIndex >= g.Columns.Count Then Return Nothing
-                Return g.Columns(ColumnIndex)
-            End Get
-        End Property
-
         Public Property Style As New DataGridViewCellStyle()
 
         Public Overrides Function ToString() As String

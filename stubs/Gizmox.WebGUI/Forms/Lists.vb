@@ -221,12 +221,6 @@ Namespace Forms
                 Return result
             End Get
         End Property
-
-        Public Sub SetItemChecked(ByVal index As Integer, ByVal value As Boolean)
-            Dim item As Object = Items(index)
-            _checked.Remove(item)
-            If value Then _checked.Add(item)
-        End Sub
     End Class
 
     Public Class ColumnHeader

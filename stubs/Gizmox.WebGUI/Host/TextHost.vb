@@ -31,7 +31,7 @@ Namespace Host
             "  dbl GRID ROW COL           double-click a grid cell" & vbLf &
             "  edit GRID ROW COL VALUE... edit a grid cell" & vbLf &
             "  tick GRID ROW COL on|off   set a check-box cell and click it" & vbLf &
-            "  date NAME dd-MM-yyyy       set a calendar or date picker" & vbLf &
+            "  date NAME dd-MM-yyyy       set a calendar" & vbLf &
             "  upload PATH [PATH...]      answer the open file dialog" & vbLf &
             "  close                      close the active form (the title bar's X)" & vbLf &
             "  forms                      list the open forms, active last" & vbLf &
@@ -185,10 +185,8 @@ Namespace Host
                     End If
                     If TypeOf c Is MonthCalendar Then
                         DirectCast(c, MonthCalendar).Value = d
-                    ElseIf TypeOf c Is DateTimePicker Then
-                        DirectCast(c, DateTimePicker).Value = d
                     Else
-                        Throw New HostError(t(1).Text & " is not a calendar or date picker")
+                        Throw New HostError(t(1).Text & " is not a calendar")
                     End If
 
                 Case Else
@@ -398,8 +396,6 @@ Namespace Host
                 state = Quote(c.Text)
             ElseIf TypeOf c Is MonthCalendar Then
                 state = "date " & DirectCast(c, MonthCalendar).Value.ToString("dd-MM-yyyy", CultureInfo.InvariantCulture)
-            ElseIf TypeOf c Is DateTimePicker Then
-                state = "date " & DirectCast(c, DateTimePicker).Value.ToString("dd-MM-yyyy", CultureInfo.InvariantCulture)
             ElseIf TypeOf c Is PictureBox Then
                 ' a picture carries state only through its colour here
                 Dim color As System.Drawing.Color = c.BackColor

@@ -118,7 +118,7 @@ Partial Class AccoesDisciplinaresDoRelator
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.Color.DimGray
         Me.DGV.RowsDefaultCellStyle = DataGridViewCellStyle2
         Me.DGV.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
-        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullColumnSelect
+        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGV.Size = New System.Drawing.Size(998, 222)
         Me.DGV.TabIndex = 0
         Me.DGV.UseInternalPaging = False
@@ -507,7 +507,7 @@ Partial Class AccoesDisciplinaresDoRelator
         Me.Panel1.BackColor = System.Drawing.Color.Empty
         Me.Panel1.Controls.Add(Me.btnExportExcel)
         Me.Panel1.Controls.Add(Me.lblTotalRegistos)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 299)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(998, 25)
@@ -515,7 +515,7 @@ Partial Class AccoesDisciplinaresDoRelator
         '
         'lblTotalRegistos
         '
-        Me.lblTotalRegistos.Dock = Gizmox.WebGUI.Forms.DockStyle.Left
+        Me.lblTotalRegistos.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
         Me.lblTotalRegistos.Location = New System.Drawing.Point(756, 0)
         Me.lblTotalRegistos.Name = "lblTotalRegistos"
         Me.lblTotalRegistos.Padding = New Gizmox.WebGUI.Forms.Padding(0, 0, 5, 0)

@@ -215,10 +215,9 @@ Public Class ComportamentosAlunoMatricula
         ' When the guardian has both a personal and an institutional address the user chooses.
         ' Otherwise the types are passed on as returned.
         If Tipos.Pessoal AndAlso Tipos.Institucional Then
-            Using form As New JEscolheTipoEmail
-                form.PopulateForm(Sub(x) SendStudentBehaviorToResponsable(comportamento, x))
-                form.ShowDialog()
-            End Using
+            Dim form As New JEscolheTipoEmail
+            form.PopulateForm(Sub(x) SendStudentBehaviorToResponsable(comportamento, x))
+            form.ShowDialog()
         Else
             SendStudentBehaviorToResponsable(comportamento, Tipos)
         End If

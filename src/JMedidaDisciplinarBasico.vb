@@ -95,11 +95,10 @@ Public Class JMedidaDisciplinarBasico
             Dim descricao As String = Trim(Row.Cells(Me.dgtDescricao.Index).Value)
 
             ' A row is saved if it is new (key 0) or its trimmed code or description differs from
-            ' the stored DTO. The trimmed values are written back into the row's DTO, which is
-            ' shared by both lists.
+            ' the stored DTO. The trimmed values go into a copy shared by both lists, so the row's
+            ' DTO still shows the change if the validation below refuses the save.
             If pena.PK_PenaDisciplinar = 0 OrElse Trim(pena.Codigo) <> codigo OrElse Trim(pena.Descricao) <> descricao Then
-                pena.Codigo = codigo
-                pena.Descricao = descricao
+                pena = New DTOPenaDisciplinar With {.PK_PenaDisciplinar = pena.PK_PenaDisciplinar, .Codigo = codigo, .Descricao = descricao}
                 medidasGravar.Add(pena)
             End If
 

@@ -79,9 +79,10 @@ Public Class JMotivoBasico
 
             ' PK_MotivoDisciplinar 0 marks a row not yet saved, so it always counts as changed.
             ' Other rows count only when the trimmed code or description differs.
+            ' The new values go into a copy, so the row's DTO still shows the change if the
+            ' validation below refuses the save.
             If Motivo.PK_MotivoDisciplinar = 0 OrElse Trim(Motivo.Codigo) <> Codigo OrElse Trim(Motivo.Descricao) <> Desc Then
-                Motivo.Codigo = Codigo
-                Motivo.Descricao = Desc
+                Motivo = New InovarServices.DALDTOs.DTOMotivoDisciplinar With {.PK_MotivoDisciplinar = Motivo.PK_MotivoDisciplinar, .Codigo = Codigo, .Descricao = Desc}
                 lMotivosAlterados.Add(Motivo)
             End If
 

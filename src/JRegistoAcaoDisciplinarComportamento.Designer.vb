@@ -395,7 +395,7 @@ Partial Class JRegistoAcaoDisciplinarComportamento
         Me.dgComportamentos.ReadOnly = True
         Me.dgComportamentos.RowHeadersVisible = False
         Me.dgComportamentos.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
-        Me.dgComportamentos.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullColumnSelect
+        Me.dgComportamentos.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgComportamentos.Size = New System.Drawing.Size(665, 72)
         Me.dgComportamentos.TabIndex = 20
         '
@@ -553,7 +553,7 @@ Partial Class JRegistoAcaoDisciplinarComportamento
         Me.DGV.RowsDefaultCellStyle = DataGridViewCellStyle3
         Me.DGV.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
         Me.DGV.ScrollBars = Gizmox.WebGUI.Forms.ScrollBars.Vertical
-        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullColumnSelect
+        Me.DGV.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGV.Size = New System.Drawing.Size(665, 92)
         Me.DGV.TabIndex = 0
         Me.DGV.UseInternalPaging = False

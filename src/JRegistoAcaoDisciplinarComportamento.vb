@@ -270,9 +270,10 @@ Public Class JRegistoAcaoDisciplinarComportamento
         dto.AnoLetivo = _appConfig.AnoLectivo.Inteiro
         dto.AppItem = _appItem
 
-        ' The returned key is used below instead of _pkregistodisciplinar, so a new record gets
-        ' its behaviours and files linked to the key just created.
+        ' The returned key links the behaviours and files of a new record, and is kept so that a
+        ' save repeated after a file failure updates that record instead of inserting another.
         Dim pkRegisto As Integer = _service.GravaRegistoDisciplinar(dto)
+        _pkregistodisciplinar = pkRegisto
 
         SaveComportamentos(pkRegisto)
 

@@ -87,11 +87,11 @@ Public Module UiExtensions
 
         ' If either value is not an integer, Handled stays False and the grid's default comparison
         ' is used for that pair.
-        If Not Integer.TryParse(e.CellValue1.ToString(), valor1) Then
+        If Not Integer.TryParse(Convert.ToString(e.CellValue1), valor1) Then
             Exit Sub
         End If
 
-        If Not Integer.TryParse(e.CellValue2.ToString(), valor2) Then
+        If Not Integer.TryParse(Convert.ToString(e.CellValue2), valor2) Then
             Exit Sub
         End If
 
@@ -335,7 +335,7 @@ Public Module UiExtensions
             Return
         End If
 
-        dg.CurrentPage = Math.Round((line / dg.ItemsPerPage) + 1, 0, MidpointRounding.AwayFromZero)
+        dg.CurrentPage = (line \ dg.ItemsPerPage) + 1
         dg.Update()
     End Sub
 
@@ -400,7 +400,7 @@ Public Module UiExtensions
         ' The Tag always ends up holding the current SelectedValue, so the next call compares
         ' against it. When there is no Tag yet, or canRepeatEvent is True, a sentinel string is
         ' compared instead.
-        Dim ignore = combo.SelectedValue Is tag
+        Dim ignore = Object.Equals(combo.SelectedValue, tag)
 
         combo.Tag = combo.SelectedValue
 
@@ -413,9 +413,9 @@ Public Module UiExtensions
         Dim maxRow As Integer, pageIndex As Integer
 
         maxRow = dgv.Rows.Count - 1
-        ' The start of the next page is capped at the last row. For example, at 10 per page on
-        ' page 2 with 15 rows, this returns 14.
-        pageIndex = dgv.ItemsPerPage * dgv.CurrentPage
+        ' The last row of the current page, capped at the last row. For example, at 10 per page on
+        ' page 2 this returns 19, or 14 with 15 rows.
+        pageIndex = dgv.ItemsPerPage * dgv.CurrentPage - 1
 
         Return Math.Min(maxRow, pageIndex)
     End Function
@@ -545,7 +545,7 @@ Public Module UiExtensions
         Dim arraText As DataTable = TryCast(cmb.DataSource, DataTable)
 
         If arraText Is Nothing Then
-            arraText = TryCast(cmb.DataSource, DataView).ToTable
+            arraText = TryCast(cmb.DataSource, DataView)?.ToTable
         End If
 
         If arraText Is Nothing Then
@@ -664,7 +664,7 @@ Public Module UiExtensions
         Dim dt As DataTable = TryCast(cmb.DataSource, DataTable)
 
         If dt Is Nothing Then
-            dt = TryCast(cmb.DataSource, DataView).ToTable()
+            dt = TryCast(cmb.DataSource, DataView)?.ToTable()
         End If
 
         If dt Is Nothing Then
@@ -672,12 +672,16 @@ Public Module UiExtensions
         End If
 
         Dim val = row.Cells(cmb.Index).Value
+        If val Is Nothing OrElse IsDBNull(val) Then
+            Return ifnot
+        End If
         ' This builds a DataTable.Select filter such as Id = 5. String value columns get quotes,
-        ' as in Nome = 'x'. Only the first matching row is used.
+        ' as in Nome = 'x', with any apostrophe doubled. Only the first matching row is used.
         Dim format As String = "{0} = {1}"
 
         If dt.Columns(cmb.ValueMember).DataType Is GetType(String) Then
             format = "{0} = '{1}'"
+            val = val.ToString().Replace("'", "''")
         End If
 
         Dim dr() As DataRow = dt.Select(format.FormatWith(cmb.ValueMember, val))
@@ -755,6 +759,9 @@ Public Module UiExtensions
             Dim dr = New List(Of Object)
             ' Cells are read in grid order, one value per DataTable column.
             For Each cell As DataGridViewCell In row.Cells
+                If Not hiddenColumnsToo AndAlso Not dgv.Columns(cell.ColumnIndex).Visible Then
+                    Continue For
+                End If
                 dr.Add(cell.Value)
             Next
             dt.Rows.Add(dr.ToArray())
@@ -793,6 +800,9 @@ Public Module UiExtensions
         For Each row As DataGridViewRow In dgv.Rows
             Dim dr = New List(Of Object)
             For Each cell As DataGridViewCell In row.Cells
+                If Not hiddenColumnsToo AndAlso Not dgv.Columns(cell.ColumnIndex).Visible Then
+                    Continue For
+                End If
                 dr.Add(cell.Value)
             Next
             dt.Rows.Add(dr.ToArray())
@@ -1158,11 +1168,8 @@ Public Module UiExtensions
     <Runtime.CompilerServices.Extension()> _
     Public Function ToByteArray(value As String) As Byte()
         Try
-            Dim fname = My.Computer.FileSystem.GetTempFileName()
-            ' WriteAllText uses UTF-8 without a byte-order mark by default, so the result is the
-            ' string's UTF-8 bytes.
-            IO.File.WriteAllText(fname, value)
-            Return IO.File.ReadAllBytes(fname)
+            ' The string's UTF-8 bytes, without a byte-order mark.
+            Return Text.Encoding.UTF8.GetBytes(value)
         Catch
             ' Any failure yields an empty array rather than an exception.
             Return New Byte(-1) {}
@@ -1174,7 +1181,7 @@ Public Module UiExtensions
         Try
             ' OpenOrCreate creates a missing file, so a missing path yields an empty array rather
             ' than an error.
-            Using fs = New FileStream(fullpath, FileMode.OpenOrCreate)
+            Using fs = New FileStream(fullpath, FileMode.OpenOrCreate, FileAccess.Read, FileShare.ReadWrite)
                 Return AsByteArray(fs)
             End Using
         Catch
@@ -1235,7 +1242,7 @@ Public Module UiExtensions
 
         Dim row = dr.First()
 
-        If row(column) Is Nothing Then
+        If row.IsNull(column) Then
             Return ifCant
         End If
 
@@ -1272,7 +1279,7 @@ Public Module UiExtensions
             Return Nothing
         End If
 
-        If Not rowIndex.IsBetween(-1, dg.Rows.Count) Then
+        If Not rowIndex.IsBetween(-1, dg.Rows.Count - 1) Then
             Return Nothing
         End If
 
@@ -1406,7 +1413,7 @@ Public Module UiExtensions
 
         sb.Append("<tr>")
         For Each col As DataColumn In dt.Columns
-            sb.AppendFormat("<td>{0}</td>", col.ColumnName)
+            sb.AppendFormat("<td>{0}</td>", Net.WebUtility.HtmlEncode(col.ColumnName))
         Next
         sb.AppendLine("</tr>")
 
@@ -1414,7 +1421,7 @@ Public Module UiExtensions
             sb.Append("<tr>")
             For Each col As DataColumn In dt.Columns
                 Dim val = row.[Try](col.ColumnName)
-                sb.AppendFormat("<td>{0}</td>", val)
+                sb.AppendFormat("<td>{0}</td>", Net.WebUtility.HtmlEncode(Convert.ToString(val)))
             Next
             sb.AppendLine("</tr>")
         Next
@@ -1471,17 +1478,19 @@ Public Module UiExtensions
         Dim result = New List(Of String)
 
 
-        For i = 0 To charsCount - 1 Step charsCountLimitForEachItem
+        ' Each piece ends after its last punctuation mark, if it has one before its end; the
+        ' pointer moves on by the piece's length until the whole text is taken.
+        Do While charPointer < charsCount
             Dim rpItemValue = TryMid(text, charPointer + 1, charsCountLimitForEachItem)
             Dim lastokCharIndex = rpItemValue.LastIndexOfAny(pontuationChars) + 1
-            If lastokCharIndex < i + charsCountLimitForEachItem AndAlso result.Count() + 1 < mediumItemsCount Then
+            If lastokCharIndex > 0 AndAlso lastokCharIndex < charsCountLimitForEachItem AndAlso result.Count() + 1 < mediumItemsCount Then
                 result.Add(TryMid(text, charPointer + 1, lastokCharIndex))
-                charPointer = lastokCharIndex
+                charPointer += lastokCharIndex
             Else
                 result.Add(rpItemValue)
-                charPointer = i + charsCountLimitForEachItem
+                charPointer += charsCountLimitForEachItem
             End If
-        Next
+        Loop
         Return result
     End Function
 

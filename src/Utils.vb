@@ -47,7 +47,9 @@ Public Class Utils
 
     Public Shared Function GetWhiteBMPInByteArray() As Byte()
         Dim conversor As New ImageConverter()
-        Return CType(conversor.ConvertTo(GetWhiteBMP(), GetType(Byte())), Byte())
+        Using imagem As Image = GetWhiteBMP()
+            Return CType(conversor.ConvertTo(imagem, GetType(Byte())), Byte())
+        End Using
     End Function
 
     Friend Shared Function ValidaDatasCaixas(NomeData As String, Valor As String, MostraMensagem As Boolean) As Boolean
@@ -92,7 +94,7 @@ Public Class Utils
                 Exit Function
             End If
 
-            If Not IsDate(CDateMinha(DiaNumerico & "-" & MesNumerico & "-" & AnoNumerico)) Then
+            If Not Dates.IsDate(DiaNumerico & "-" & MesNumerico & "-" & AnoNumerico) Then
                 If MostraMensagem Then MyMsg.W("Validação de Dados", "A data inserida para '" & NomeData & "' é inválida !" & vbNewLine & "Formato da data : dd-mm-aaaa .")
                 Exit Function
             End If
@@ -154,7 +156,7 @@ Public Class Utils
                 Exit Function
             End If
 
-            If Not IsDate(CDateMinha(DiaNumerico & "-" & MesNumerico & "-" & AnoNumerico)) Then
+            If Not Dates.IsDate(DiaNumerico & "-" & MesNumerico & "-" & AnoNumerico) Then
                 If MostraMensagem Then
                     MyMsg.W("Validação de Dados", "A data inserida para '" & NomeData & "' é inválida !" & vbNewLine & "Formato da data : dd-mm-aaaa .")
                     If Caixa.Visible = True Then Caixa.Focus()
@@ -399,12 +401,12 @@ Public Class Utils
 
     Public Shared Function PositiveIntegerComVazios1A5() As Gizmox.WebGUI.Forms.TextBoxValidation
         Const MESSAGE As String = "Este campo espera um número inteiro entre 1 e 5."
-        Return GenericValidator("[1-5]*", MESSAGE, "1-5")
+        Return GenericValidator("[1-5]?", MESSAGE, "1-5")
     End Function
 
     Public Shared Function PositiveIntegerComVazios1A20() As Gizmox.WebGUI.Forms.TextBoxValidation
         Const MESSAGE As String = "Este campo espera um número inteiro entre 1 e 20."
-        Return GenericValidator("[1-20]*", MESSAGE, "1-20")
+        Return GenericValidator("([1-9]|1[0-9]|20)?", MESSAGE, "0-9")
     End Function
 
     Public Shared Function NumeroBI() As Gizmox.WebGUI.Forms.TextBoxValidation
@@ -609,8 +611,8 @@ Public Class Utils
 
     Friend Shared Function CData(valor As String) As Date
         Dim infinite As New Date(1900, 1, 1)
-        Date.TryParse(Trim(valor), infinite)
-        Return infinite
+        Dim data As Date
+        Return If(Date.TryParse(Trim(valor), data), data, infinite)
     End Function
 
     Friend Shared Function IfNotDateReturnEmpty(Value As String) As String
@@ -838,7 +840,7 @@ Public Class Utils
             ' type. Only primitive or String elements are joined, and other collections fall back
             ' to their ToString.
             Dim valueElemType As Type = If(valueType.IsGenericType, valueType.GetGenericArguments()(0), valueType.GetElementType())
-            If valueElemType.IsPrimitive OrElse valueElemType = GetType(String) Then
+            If valueElemType IsNot Nothing AndAlso (valueElemType.IsPrimitive OrElse valueElemType = GetType(String)) Then
                 Dim enumerable As IEnumerable = TryCast(properties(key), IEnumerable)
                 properties(key) = String.Join(Of Object)(separator, enumerable.Cast(Of Object)())
             End If

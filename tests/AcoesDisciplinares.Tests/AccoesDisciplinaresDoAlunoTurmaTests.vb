@@ -44,6 +44,7 @@ Public Class AccoesDisciplinaresDoAlunoTurmaTests
         editor.Close()
 
         grid.PerformCellClick(0, 2)
+        Assert.True(grid.Rows(2).Selected)
         Botao("btnDel").PerformClick()
         Answer("BtSim")
         Assert.Equal(2, grid.Rows.Count)

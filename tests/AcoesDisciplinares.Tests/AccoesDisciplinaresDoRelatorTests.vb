@@ -63,6 +63,7 @@ Public Class AccoesDisciplinaresDoRelatorTests
         Click(screen, "btnDelete")
         Assert.Equal("Não indicou a ação disciplinar que pretende eliminar.", Dismiss())
         grid.PerformCellClick(2, 1)
+        Assert.True(grid.Rows(1).Selected)
         Click(screen, "btnDelete")
         Answer("BtNao")
         Assert.Equal(4, grid.Rows.Count)

@@ -108,6 +108,10 @@ Public Class MyMsgStylesUtilsTests
         Assert.Equal("", novo.Text)
         Assert.Equal("add2.png", Icon(novo))
         Assert.Equal(BorderStyle.Fixed3D, Find(Of DataGridView)(comportamentos, "DGRegistoComportamento").BorderStyle)
+
+        Dim porLinha As New DataGridView With {.CustomTemplate = "FullRowSelect"}
+        Call New DataGridViewStyler().Apply(porLinha)
+        Assert.Equal(DataGridViewSelectionMode.FullRowSelect, porLinha.SelectionMode)
     End Sub
 
     <Fact>
@@ -242,10 +246,16 @@ Public Class MyMsgStylesUtilsTests
         Assert.Equal(1, grid.LastRow().Index)
         Dim back = grid.ToDataTable()
         Assert.Equal("Matemática", back.Rows(1)("dgtValue"))
+        ' Hidden columns left out: one value a column.
+        grid.Columns(0).Visible = False
+        Assert.Equal({"Matemática"}, grid.ToDataTable(False).Rows(1).ItemArray)
+        Assert.Equal({"Matemática"}, grid.ToDataTableByHeaderText(False).Rows(1).ItemArray)
+        grid.Columns(0).Visible = True
 
         grid.Rows(1).Tag = "disciplina 2"
         grid.PerformCellClick(0, 1)
         Assert.Equal("disciplina 2", grid.CurrentTag(Of String)())
+        Assert.Null(grid.CurrentTag(Of String)(2))
         Assert.True(grid.SkipCellClick(New DataGridViewCellEventArgs(0, -1)))
         Assert.False(grid.SkipCellClick(New DataGridViewCellEventArgs(0, 1)))
 
@@ -254,6 +264,55 @@ Public Class MyMsgStylesUtilsTests
         cmb.SelectedIndex = 1
         Assert.Equal(2, cmb.GetSelectedItem())
         Assert.Equal("Matemática", cmb.GetSelectedItem("Value"))
+        ' The same value again is skipped, though each read boxes it anew.
+        Assert.False(cmb.SkipSelectedValueChanged(Of Integer)())
+        Assert.True(cmb.SkipSelectedValueChanged(Of Integer)())
+
+        ' Line 5 at 10 a page is on page 1; page 1 at 1 a page ends at row 0.
+        grid.UseInternalPaging = True
+        grid.ItemsPerPage = 10
+        grid.SetPage(5)
+        Assert.Equal(1, grid.CurrentPage)
+        grid.ItemsPerPage = 1
+        Assert.Equal(0, grid.LastDisplayedRowIndex())
+
+        ' An empty cell is no integer, and a null first cell gives the fallback.
+        Dim sortArgs As New DataGridViewSortCompareEventArgs(Nothing, 3)
+        UiExtensions.SortCompareInt(grid, sortArgs)
+        Assert.False(sortArgs.Handled)
+        dt.Rows(0)("Value") = DBNull.Value
+        Assert.Equal("-", dt.Select().TryFirstCell("Value", "-"))
+
+        ' A grid combo column: a value with an apostrophe is found; a list source gives the fallback.
+        dt.Rows(0)("Value") = "O'Neil"
+        Dim pessoas As New DataGridView
+        Dim col As New DataGridViewComboBoxColumn With {.DataSource = dt, .ValueMember = "Value"}
+        pessoas.Columns.Add(col)
+        pessoas.Rows.Add("O'Neil")
+        Assert.Equal(1, pessoas.Rows(0).GetSelectedItem(col, "Key", 0))
+        col.DataSource = New List(Of String) From {"O'Neil"}
+        Assert.Equal(0, pessoas.Rows(0).GetSelectedItem(col, "Key", 0))
+        Dim lista As New ComboBox With {.DataSource = New List(Of String) From {"O'Neil"}, .DropDownWidth = 80}
+        lista.TrySetAutoDropDownWidth(300)
+        Assert.Equal(80, lista.DropDownWidth)
+    End Sub
+
+    <Fact>
+    Public Sub TextHelpersKeepTheirContent()
+        Dim dt As New DataTable
+        dt.Columns.Add("Obs", GetType(String))
+        dt.Rows.Add("<b>1 & 2</b>")
+        Assert.Contains("<td>&lt;b&gt;1 &amp; 2&lt;/b&gt;</td>", dt.ToHTML())
+
+        ' Pieces within the limit, cut after punctuation, that join back to the text.
+        Dim texto = "Chegou atrasado. Não trouxe o material! Perturbou a aula sem parar e foi advertido"
+        Dim pedacos = texto.MidToList(30)
+        Assert.Equal(texto, String.Concat(pedacos))
+        Assert.Equal("Chegou atrasado.", pedacos(0))
+        Assert.All(pedacos, Sub(p) Assert.InRange(p.Length, 1, 30))
+
+        ' A collection with no element type falls back to its ToString.
+        Assert.Equal("Ids=System.Collections.ArrayList", Utils.ToQueryString(New With {.Ids = New ArrayList From {1}}))
     End Sub
 
 End Class

@@ -99,8 +99,10 @@ Namespace Forms
             RaiseEvent FormClosed(Me, e)
         End Sub
 
-        ' Raises nothing; safe twice. As in a browser, a shown form stays open until it is closed.
+        ' Raises nothing; safe twice. An open form disposed outside its own close is destroyed: it
+        ' leaves the open forms, closed, with no close events.
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If IsShown AndAlso Not IsClosed AndAlso Not _closing Then _IsClosed = True : Application.RemoveOpenForm(Me)
             MyBase.Dispose(disposing)
         End Sub
     End Class

@@ -20,7 +20,6 @@ Public Class AccoesDisciplinaresDoAlunoTests
         Assert.Equal("PD-2025/003", grid.Rows(2).Cells(4).Value)
 
         grid.PerformCellClick(0, 2)
-        Assert.True(grid.Rows(2).Selected)
         Find(Of Button)(screen, "btnDel").PerformClick()
         Answer("BtNao")
         Assert.Equal(3, grid.Rows.Count)

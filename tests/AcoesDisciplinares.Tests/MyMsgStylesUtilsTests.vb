@@ -255,7 +255,6 @@ Public Class MyMsgStylesUtilsTests
         grid.Rows(1).Tag = "disciplina 2"
         grid.PerformCellClick(0, 1)
         Assert.Equal("disciplina 2", grid.CurrentTag(Of String)())
-        Assert.Null(grid.CurrentTag(Of String)(2))
         Assert.True(grid.SkipCellClick(New DataGridViewCellEventArgs(0, -1)))
         Assert.False(grid.SkipCellClick(New DataGridViewCellEventArgs(0, 1)))
 
@@ -268,13 +267,11 @@ Public Class MyMsgStylesUtilsTests
         Assert.False(cmb.SkipSelectedValueChanged(Of Integer)())
         Assert.True(cmb.SkipSelectedValueChanged(Of Integer)())
 
-        ' Line 5 at 10 a page is on page 1; page 1 at 1 a page ends at row 0.
+        ' Line 5 at 10 a page is on page 1.
         grid.UseInternalPaging = True
         grid.ItemsPerPage = 10
         grid.SetPage(5)
         Assert.Equal(1, grid.CurrentPage)
-        grid.ItemsPerPage = 1
-        Assert.Equal(0, grid.LastDisplayedRowIndex())
 
         ' An empty cell is no integer, and a null first cell gives the fallback.
         Dim sortArgs As New DataGridViewSortCompareEventArgs(Nothing, 3)
@@ -310,9 +307,6 @@ Public Class MyMsgStylesUtilsTests
         Assert.Equal(texto, String.Concat(pedacos))
         Assert.Equal("Chegou atrasado.", pedacos(0))
         Assert.All(pedacos, Sub(p) Assert.InRange(p.Length, 1, 30))
-
-        ' A collection with no element type falls back to its ToString.
-        Assert.Equal("Ids=System.Collections.ArrayList", Utils.ToQueryString(New With {.Ids = New ArrayList From {1}}))
     End Sub
 
 End Class

@@ -16,8 +16,8 @@ Imports Utils = EnsinoBasico.Utils
 
 Public Class ComportamentosAlunoMatricula
 #Region "Variables"
-    Private _iconEmailVerde As AssemblyResourceHandle = MyResources.GetIcon(MyResourcesIcons._159)
-    Private _iconEmailVermelho As AssemblyResourceHandle = MyResources.GetIcon(MyResourcesIcons._160)
+    Private _iconEmailVerde As AssemblyResourceHandle = MyResources.GetIcon(MyResourcesIcons.EmailPorEnviar)
+    Private _iconEmailVermelho As AssemblyResourceHandle = MyResources.GetIcon(MyResourcesIcons.EmailEnviado)
     Private _confp As AcessoMenusAlunos.ConfiguracaoDeAcesso
     Dim _onComportamentoEnviadoEmail As Action
     Dim _service As New ComportamentoAlunoService

@@ -28,8 +28,8 @@ Friend Enum MyResourcesIcons As Integer
 
     <Description("nao.png")> LetraNao = 10
 
-    <Description("email_por_enviar.png")> _159 = 11
+    <Description("email_por_enviar.png")> EmailPorEnviar = 11
 
-    <Description("email_enviado.png")> _160 = 12
+    <Description("email_enviado.png")> EmailEnviado = 12
 
 End Enum

@@ -135,54 +135,54 @@ Public Class AccoesDisciplinaresDoRelator
     End Sub
 
     Private Sub SetFiltros()
-        Dim listProps As New Dictionary(Of Integer, String)
-        Dim listPropsNome As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
+        Dim listPropsAno As New Dictionary(Of Integer, String)
+        Dim listPropsTurma As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
         Dim listPropsProcesso As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
-        Dim listPropsOcorrencia As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
+        Dim listPropsNome As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
+        Dim listPropsDataOcorrencia As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
         Dim listPropsMotivo As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
         Dim listPropsMedida As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
-        Dim listPropsPena As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
-        Dim listPropsMedidaData As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
+        Dim listPropsDataMedida As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
         Dim listPropsRelator As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()
 
         ' Each dictionary is keyed by the value its filter predicate compares against. The
         ' ContainsKey checks collapse duplicates into one option and keep Dictionary.Add from
         ' throwing on a repeated key.
         For Each item In _registosFiltrados
-            If Not listProps.ContainsKey(item.IDAno) Then
-                listProps.Add(item.IDAno, item.TurmaAno)
+            If Not listPropsAno.ContainsKey(item.IDAno) Then
+                listPropsAno.Add(item.IDAno, item.TurmaAno)
             End If
 
-            If Not listPropsNome.ContainsKey(item.Turma) Then
-                listPropsNome.Add(item.Turma, item.Turma)
+            If Not listPropsTurma.ContainsKey(item.Turma) Then
+                listPropsTurma.Add(item.Turma, item.Turma)
             End If
 
             If Not listPropsProcesso.ContainsKey(item.AlunoProcesso.ToString) Then
                 listPropsProcesso.Add(item.AlunoProcesso.ToString, item.AlunoProcesso.ToString)
             End If
 
-            If Not listPropsOcorrencia.ContainsKey(item.AlunoNome) Then
-                listPropsOcorrencia.Add(item.AlunoNome, item.AlunoNome)
+            If Not listPropsNome.ContainsKey(item.AlunoNome) Then
+                listPropsNome.Add(item.AlunoNome, item.AlunoNome)
             End If
 
             ' Dates are keyed by the same dd-mm-yyyy string that Filtrar compares, so the option
             ' and the predicate always match.
-            If Not listPropsMotivo.ContainsKey(item.DataOcorrencia.To_ddmmyyyy_ZeroPadded) Then
-                listPropsMotivo.Add(item.DataOcorrencia.To_ddmmyyyy_ZeroPadded, item.DataOcorrencia.To_ddmmyyyy_ZeroPadded)
+            If Not listPropsDataOcorrencia.ContainsKey(item.DataOcorrencia.To_ddmmyyyy_ZeroPadded) Then
+                listPropsDataOcorrencia.Add(item.DataOcorrencia.To_ddmmyyyy_ZeroPadded, item.DataOcorrencia.To_ddmmyyyy_ZeroPadded)
             End If
 
             ' Motive, measure and reporter use the foreign key as the value and the description as
             ' the text. Two records with the same key show whichever description came first.
-            If Not listPropsMedida.ContainsKey(item.FK_MotivoDisciplinar.ToString) Then
-                listPropsMedida.Add(item.FK_MotivoDisciplinar.ToString, item.DescricaoMotivo)
+            If Not listPropsMotivo.ContainsKey(item.FK_MotivoDisciplinar.ToString) Then
+                listPropsMotivo.Add(item.FK_MotivoDisciplinar.ToString, item.DescricaoMotivo)
             End If
 
-            If Not listPropsPena.ContainsKey(item.FK_PenaDisciplinar.ToString) Then
-                listPropsPena.Add(item.FK_PenaDisciplinar.ToString, item.DescricaoPena)
+            If Not listPropsMedida.ContainsKey(item.FK_PenaDisciplinar.ToString) Then
+                listPropsMedida.Add(item.FK_PenaDisciplinar.ToString, item.DescricaoPena)
             End If
 
-            If Not listPropsMedidaData.ContainsKey(item.DataPena) Then
-                listPropsMedidaData.Add(item.DataPena, item.DataPena)
+            If Not listPropsDataMedida.ContainsKey(item.DataPena) Then
+                listPropsDataMedida.Add(item.DataPena, item.DataPena)
             End If
 
             If Not listPropsRelator.ContainsKey(item.FK_Relator.ToString) Then
@@ -194,17 +194,17 @@ Public Class AccoesDisciplinaresDoRelator
         ' Years are keyed by the integer IDAno so they sort numerically, for example 5 before 10.
         ' They are then passed as a list, which keeps this order. The dictionary overload would
         ' re-sort them by text.
-        Dim listPropsSorted = listProps.OrderBy(Function(a) a.Key)
+        Dim listPropsSorted = listPropsAno.OrderBy(Function(a) a.Key)
         Dim listPropsSortedSource = listPropsSorted.Select(Function(a) New KeyValuePair(Of String, String)(a.Key.ToString, a.Value)).ToList
 
         Filtros_SetDataSource(cmbAno, listPropsSortedSource, "<Ano>")
-        Filtros_SetDataSource(cmbTurma, listPropsNome, "<Turma>")
+        Filtros_SetDataSource(cmbTurma, listPropsTurma, "<Turma>")
         Filtros_SetDataSource(cmbProcesso, listPropsProcesso, "<Proc.>")
-        Filtros_SetDataSource(cmbNome, listPropsOcorrencia, "<Nome>")
-        Filtros_SetDataSource(cmbDataOcorrencia, listPropsMotivo, "<Data>")
-        Filtros_SetDataSource(cmbMotivo, listPropsMedida, "<Motivo>")
-        Filtros_SetDataSource(cmbMedida, listPropsPena, "<Medida>")
-        Filtros_SetDataSource(cmbDataMedida, listPropsMedidaData, "<Data>")
+        Filtros_SetDataSource(cmbNome, listPropsNome, "<Nome>")
+        Filtros_SetDataSource(cmbDataOcorrencia, listPropsDataOcorrencia, "<Data>")
+        Filtros_SetDataSource(cmbMotivo, listPropsMotivo, "<Motivo>")
+        Filtros_SetDataSource(cmbMedida, listPropsMedida, "<Medida>")
+        Filtros_SetDataSource(cmbDataMedida, listPropsDataMedida, "<Data>")
         Filtros_SetDataSource(cmbRelator, listPropsRelator, "<Relator>")
 
         Dim listEstados As Dictionary(Of String, String) = Filtros_GetDefaultDictionary()

@@ -50,7 +50,7 @@ Public Class LabelStyler
         c.ForeColor = Color.Blue
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         c.BackColor = Color.FromArgb(240, 240, 240)
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
@@ -60,7 +60,7 @@ Public Class LabelStyler
         c.ForeColor = Color.Blue
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         c.BackColor = Color.FromArgb(240, 240, 240)
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
@@ -72,28 +72,28 @@ Public Class LabelStyler
         c.TextAlign = Global.System.Drawing.ContentAlignment.MiddleRight
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = ColorTranslator.FromHtml("#878787")
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     Private Sub TemporarioLegendasLeft(c As Label)
         c.TextAlign = Global.System.Drawing.ContentAlignment.MiddleLeft
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = ColorTranslator.FromHtml("#878787")
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     Private Sub TemporarioLegendasHeader(c As Label)
         c.TextAlign = Global.System.Drawing.ContentAlignment.MiddleCenter
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = ColorTranslator.FromHtml("#878787")
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     Private Sub LegendasFonteECor(c As Label)
 
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = ColorTranslator.FromHtml("#878787")
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     Private Sub LegendaCinzentoEscuro(c As Label)
@@ -124,7 +124,7 @@ Public Class LabelStyler
 
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = Color.Black
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     ''' <summary>
@@ -136,13 +136,13 @@ Public Class LabelStyler
         c.Font = New Font("Tahoma", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = Color.Black
         c.BorderColor = Color.DarkGray
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.Padding = New Padding(4, 0, 0, 0)
     End Sub
 
     Private Sub LegendasLetrasMaiores(c As Label)
         c.Font = New Font("Trebuchet MS", 9.25F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     ''' <summary>
@@ -150,7 +150,7 @@ Public Class LabelStyler
     ''' </summary>
     Private Sub LegendasLetrasMaioresCorCastanhoEscuro(c As Label)
         c.Font = New Font("Trebuchet MS", 9.25F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
         c.ForeColor = ColorTranslator.FromHtml("#878787")
     End Sub
 
@@ -158,7 +158,7 @@ Public Class LabelStyler
 
         c.Font = New Font("Trebuchet MS", 10.0F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = Color.Black
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     Private Sub AlinhaTextoEsquerda(c As Label)
@@ -171,21 +171,21 @@ Public Class LabelStyler
     Private Sub LabelComFundo(c As Label)
 
         c.BackColor = ColorTranslator.FromHtml("#F1F1F1")
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
 
     End Sub
 
     Private Sub LabelFundoCinzento(c As Label)
 
         c.BackColor = ColorTranslator.FromHtml("#d5d5d5")
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
 
     End Sub
 
     Private Sub LabelFundoBranco(c As Label)
 
         c.BackColor = Color.White
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
 
     End Sub
 
@@ -193,7 +193,7 @@ Public Class LabelStyler
 
         c.ForeColor = ColorTranslator.FromHtml("#28517A")
         c.BorderColor = Color.DarkGray
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
@@ -207,7 +207,7 @@ Public Class LabelStyler
         c.ForeColor = Color.Black
         c.BackColor = ColorTranslator.FromHtml("#F1F1F1")
         c.BorderColor = Color.White
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
@@ -218,13 +218,13 @@ Public Class LabelStyler
         c.ForeColor = Color.Black
         c.BackColor = ColorTranslator.FromHtml("#F1F1F1")
         c.BorderColor = Color.White
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
     Private Sub LabelBorderCinzaSuave(c As Label)
         c.BorderColor = ColorTranslator.FromHtml("#d5d5d5")
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.BorderWidth = 1
 
 
@@ -233,7 +233,7 @@ Public Class LabelStyler
     Private Sub SoBorder(c As Label)
 
         c.BorderColor = Color.DarkGray
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
@@ -243,7 +243,7 @@ Public Class LabelStyler
     Private Sub SoBorderBranco(c As Label)
 
 
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.BorderColor = Color.White
 
     End Sub
@@ -251,7 +251,7 @@ Public Class LabelStyler
     Private Sub LblAviso(c As Label)
         c.Font = New Font("Trebuchet MS", 8.25F, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = Color.Maroon
-        c.BorderStyle = 0
+        c.BorderStyle = BorderStyle.None
     End Sub
 
     ''' <summary>
@@ -273,7 +273,7 @@ Public Class LabelStyler
         c.Font = New Font("Arial", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.ForeColor = Color.FromArgb(40, 81, 122)
         c.BackColor = Color.White
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.BorderWidth = 1
         c.BorderColor = Color.DarkGray
         c.Cursor = Cursors.Hand

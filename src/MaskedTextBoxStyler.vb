@@ -35,7 +35,7 @@ Public Class MaskedTextBoxStyler
 
         c.Font = New Font("Tahoma", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.BorderColor = Color.DarkGray
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.BorderWidth = 1
         c.ForeColor = ColorTranslator.FromHtml("#28517A")
 

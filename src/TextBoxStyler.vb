@@ -27,7 +27,7 @@ Public Class TextBoxStyler
     Private Sub BorderPopUp(ByRef c As TextBox)
 
         c.BorderColor = Color.LightSteelBlue
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
 
     End Sub
 
@@ -40,7 +40,7 @@ Public Class TextBoxStyler
         c.Font = New Font("Tahoma", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.BorderColor = Color.DarkGray
         c.ForeColor = ColorTranslator.FromHtml("#28517A")
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.TextAlign = Gizmox.WebGUI.Forms.HorizontalAlignment.Left
 
     End Sub
@@ -50,7 +50,7 @@ Public Class TextBoxStyler
         c.Font = New Font("Tahoma", 8.25F, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         c.BorderColor = Color.DarkGray
         c.ForeColor = ColorTranslator.FromHtml("#28517A")
-        c.BorderStyle = 1
+        c.BorderStyle = BorderStyle.FixedSingle
         c.TextAlign = Gizmox.WebGUI.Forms.HorizontalAlignment.Center
 
     End Sub

@@ -105,7 +105,7 @@ Public Class ComportamentosAlunoMatricula
             Dim iRow = DGRegistoComportamento.Rows.Add
 
             ' Behaviour text is trimmed and capped at 2000 characters before display.
-            DGRegistoComportamento.AddValue(iRow, dgtComportamento.Index, Utils.TruncaTextoParaChrome(comp.Comportamento.Trim(), 2000))
+            DGRegistoComportamento.AddValue(iRow, dgtComportamento.Index, Utils.TruncaTextoParaChrome(comp.Comportamento.Trim(), Utils.LimiteTamanhoTextoChrome))
             DGRegistoComportamento.AddValue(iRow, dgtGrauComportamento.Index, comp.Grau)
             DGRegistoComportamento.AddValue(iRow, dgtDataComportamento.Index, comp.Data.To_ddmmyyyy_ZeroPadded)
             DGRegistoComportamento.AddValue(iRow, dgtProfessor.Index, TextoProfessorEDisciplina)
@@ -157,9 +157,9 @@ Public Class ComportamentosAlunoMatricula
     Private Sub btNovoComportamento_Click(sender As Object, e As EventArgs) Handles btNovoRegistoComportamental.Click
         Dim isNFBasico As Boolean = False
 
-        ' Only for app item 2 is the enrolment line checked further. An NF Básico line is then
-        ' treated the same as no enrolment.
-        If _appItem = 2 AndAlso _pkLinhaMatricula > 0 Then
+        ' Only for the basic-education app item is the enrolment line checked further. An NF
+        ' Básico line is then treated the same as no enrolment.
+        If _appItem = InovarMais.Core.Shared.AppItem.ENSINO_BASICO AndAlso _pkLinhaMatricula > 0 Then
             isNFBasico = _service.CheckIfIsNFBasico(_pkLinhaMatricula)
         End If
 

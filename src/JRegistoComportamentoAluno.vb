@@ -71,8 +71,8 @@ Public Class JRegistoComportamentoAluno : Inherits FormBase
         Me.Text = Me.Text & " (" & aluno.NumeroProcesso & " - " & aluno.Nome & ")"
 
         lblAviso.Visible = True
-        ' This overwrites the designer text, which has "x" where the 2000 limit goes.
-        lblAviso.Text = "Há navegadores (browsers) que poderão não suportar a visualização de textos com mais de " & 2000 & " caracteres."
+        ' This overwrites the designer text, which has "x" where the limit goes.
+        lblAviso.Text = "Há navegadores (browsers) que poderão não suportar a visualização de textos com mais de " & EnsinoBasico.Utils.LimiteTamanhoTextoChrome & " caracteres."
 
     End Sub
 

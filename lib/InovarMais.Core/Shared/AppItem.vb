@@ -1,8 +1,8 @@
 Namespace [Shared]
 
     ''' <summary>
-    ''' The area of the school application a record belongs to. The module compares it with the
-    ''' literal 2 for the basic-education area, whose enrolment lines may be marked "NF".
+    ''' The area of the school application a record belongs to. Enrolment lines of the
+    ''' basic-education area may be marked "NF".
     ''' </summary>
     Public Enum AppItem As Integer
         COMPORT_AULA = 1

@@ -546,7 +546,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
 
 #End Region
 
-    Private Sub JRegistoProcessoDisciplinar_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub JRegistoAcaoDisciplinarComportamento_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose()
         DisposeHandlers()
     End Sub
@@ -560,7 +560,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
         End If
     End Sub
 
-    Private Sub JRegistoProcessoDisciplinar_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub JRegistoAcaoDisciplinarComportamento_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Dirty tracking is tied to the save button and to the controls once the form loads.
         dirtyWarning.SetWarningControl(btnSave)
         dirtyWarning.SetControlsToHandlerWhenDirty(Me)

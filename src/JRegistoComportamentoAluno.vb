@@ -105,7 +105,7 @@ Public Class JRegistoComportamentoAluno : Inherits FormBase
         
     End Sub
 
-    Private Sub J_RegistoComportamentoAluno_FormClosed(sender As Object, e As EventArgs) Handles Me.FormClosed
+    Private Sub JRegistoComportamentoAluno_FormClosed(sender As Object, e As EventArgs) Handles Me.FormClosed
         ' This runs on every close. The argument is False if the form closed without a successful
         ' save.
         if Not OnSaveOrCloseAction Is Nothing Then
@@ -113,7 +113,7 @@ Public Class JRegistoComportamentoAluno : Inherits FormBase
         End If
     End Sub
 
-    Private Sub JComportamentoBasico_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub JRegistoComportamentoAluno_Load(sender As Object, e As EventArgs) Handles Me.Load
         _dirtyWarning.SetWarningControl(btnSave)
         _dirtyWarning.SetControlsToHandlerWhenDirty({Me})
     End Sub

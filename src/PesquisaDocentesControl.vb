@@ -140,11 +140,11 @@ Public Class PesquisaDocentesControl
         Return CType(dgPesquisa.SelectedRows(0).Tag, DTOProfessores)
     End Function
 
-    Private Sub txtProcurar_EnterKeyDown(objSender As Object, objArgs As KeyEventArgs) Handles txtPesquisa.EnterKeyDown
+    Private Sub txtPesquisa_EnterKeyDown(objSender As Object, objArgs As KeyEventArgs) Handles txtPesquisa.EnterKeyDown
         Filter()
     End Sub
 
-    Private Sub btnPesquisar_Click(sender As Object, e As EventArgs) Handles btnPesquisa.Click
+    Private Sub btnPesquisa_Click(sender As Object, e As EventArgs) Handles btnPesquisa.Click
         Filter()
     End Sub
 

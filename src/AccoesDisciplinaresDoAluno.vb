@@ -98,11 +98,11 @@ Public Class AccoesDisciplinaresDoAluno
 	End Sub
 
 	Private Sub ShowAddEditComportamento(pk As Integer, pkMatricula As Integer)
-		Dim x As New JRegistoAcaoDisciplinarComportamento
+		Dim form As New JRegistoAcaoDisciplinarComportamento
 		' Saving in the dialog refills the grid.
-		AddHandler x.GravouDados, AddressOf Fill
-		x.PopulateForm(_appItem, _appConfig.User_IdProfessor, pk, _pkAluno, pkMatricula, _pkTurma, _appConfig, False)
-		x.ShowDialog()
+		AddHandler form.GravouDados, AddressOf Fill
+		form.PopulateForm(_appItem, _appConfig.User_IdProfessor, pk, _pkAluno, pkMatricula, _pkTurma, _appConfig, False)
+		form.ShowDialog()
 	End Sub
 
 	Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click

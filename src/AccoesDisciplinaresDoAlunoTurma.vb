@@ -86,9 +86,9 @@ Public Class AccoesDisciplinaresDoAlunoTurma
     Private Sub Fill()
         ' Clears first so that refilling after a save does not duplicate rows.
         Clean()
-        Dim reference As New AccoesDisciplinaresService()
+        Dim service As New AccoesDisciplinaresService()
 
-        For Each item As DTOAcaoDisciplinar In reference.GetRegistosDisciplinares_Matriculas(_pkMatricula, _appItem)
+        For Each item As DTOAcaoDisciplinar In service.GetRegistosDisciplinares_Matriculas(_pkMatricula, _appItem)
             DGV.Rows.Add(item.DataOcorrencia.To_ddmmyyyy_ZeroPadded, item.DescricaoMotivo, item.NumProcessoDisciplinar, item.DescricaoPena, item.DataPena)
             ' The row keeps its DTO, which double-click and Delete read back.
             DGV.LastRow.Tag = item
@@ -129,9 +129,9 @@ Public Class AccoesDisciplinaresDoAlunoTurma
         If e.RowIndex < 0 Then
             Return
         End If
-        Dim pk = DirectCast(DGV.Rows(e.RowIndex).Tag, DTOAcaoDisciplinar)
+        Dim item = DirectCast(DGV.Rows(e.RowIndex).Tag, DTOAcaoDisciplinar)
 
-        Upsert(pk.PK_RegistoDisciplinar)
+        Upsert(item.PK_RegistoDisciplinar)
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
@@ -172,9 +172,9 @@ Public Class AccoesDisciplinaresDoAlunoTurma
     End Sub
 
     Private Sub Delete()
-        Dim reference As New AccoesDisciplinaresService()
+        Dim service As New AccoesDisciplinaresService()
         Dim item = DirectCast(DGV.CurrentRow.Tag, DTOAcaoDisciplinar)
-        reference.ApagaRegistoDisciplinar(item.PK_RegistoDisciplinar, Me.GetCallerIP(), _appConfig.User_Nome)
+        service.ApagaRegistoDisciplinar(item.PK_RegistoDisciplinar, Me.GetCallerIP(), _appConfig.User_Nome)
         DGV.Rows.Remove(DGV.CurrentRow)
         DGV.Update()
         ' Stays disabled until another cell click enables it again.

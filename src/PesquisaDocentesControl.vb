@@ -42,11 +42,11 @@ Public Class PesquisaDocentesControl
         ' Então remove tudo aquilo que não é docente do coordenador
         If _appConfig.ConfigExtra.PesquisaDocentes_ControloTotal = False Then
             If _appConfig.User_E_CoordenadorEscola Then
-                Dim abDocentes As List(Of Integer) = profService.DaListaPKProfessoresParaCoordenador(_appConfig.User_IdProfessor, _appConfig.AnoLectivo.Inteiro)
+                Dim pkDocentes As List(Of Integer) = profService.DaListaPKProfessoresParaCoordenador(_appConfig.User_IdProfessor, _appConfig.AnoLectivo.Inteiro)
                 ' Only a coordinator without full access is narrowed, to teachers whose
                 ' PK_Professor is listed for them in the current school year; anyone else sees the
                 ' whole list.
-                mResultado.RemoveAll(Function(x) Not abDocentes.Contains(x.PK_Professor))
+                mResultado.RemoveAll(Function(x) Not pkDocentes.Contains(x.PK_Professor))
             End If
         End If
 

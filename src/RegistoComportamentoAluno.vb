@@ -88,13 +88,13 @@ Public Class RegistoComportamentoAluno
             ByVal pkDisciplina As Integer,
             ByVal appConfig As MyApplicationHelper,
             ByVal pkLinhaMatricula As Integer)
-        ' This local shadows the field. The field is only assigned inside Initialize.
-        Dim _comportamento As New InovarServices.DALDTOs.DTOComportamentoAluno( _
+        ' The field is only assigned inside Initialize.
+        Dim comportamento As New InovarServices.DALDTOs.DTOComportamentoAluno( _
                             pkMatricula, pkProfessor, pkDisciplina, pkAluno, InovarMais.Core.Shared.AppItem.COMPORT_AULA)
-        _comportamento.AppItem = appItem
-        _comportamento.FK_Turma = pkTurma
-        _comportamento.AnoLetivo = appConfig.AnoLectivo.Inteiro
-        Me.Initialize(pkTurma, pkProfessor, appConfig, _comportamento, pkLinhaMatricula)
+        comportamento.AppItem = appItem
+        comportamento.FK_Turma = pkTurma
+        comportamento.AnoLetivo = appConfig.AnoLectivo.Inteiro
+        Me.Initialize(pkTurma, pkProfessor, appConfig, comportamento, pkLinhaMatricula)
     End Sub
 
 
@@ -114,16 +114,16 @@ Public Class RegistoComportamentoAluno
             ByVal horaInicio As String,
             ByVal horaTermo As String,
             ByVal appConfig As MyApplicationHelper)
-        Dim _comportamento As New InovarServices.DALDTOs.DTOComportamentoAluno( _
+        Dim comportamento As New InovarServices.DALDTOs.DTOComportamentoAluno( _
                                 pkMatricula, pkProfessor, pkDisciplina, pkAluno, InovarMais.Core.Shared.AppItem.COMPORT_AULA)
-        _comportamento.AppItem = appItem
-        _comportamento.FK_Turma = pkTurma
-        _comportamento.AnoLetivo = appConfig.AnoLectivo.Inteiro
+        comportamento.AppItem = appItem
+        comportamento.FK_Turma = pkTurma
+        comportamento.AnoLetivo = appConfig.AnoLectivo.Inteiro
         _data = data
         _horaInicio = horaInicio
         _horaTermo = horaTermo
         _isDataETemposEnabled = False
-        Me.Initialize(pkTurma, pkProfessor, appConfig, _comportamento, 0)
+        Me.Initialize(pkTurma, pkProfessor, appConfig, comportamento, 0)
     End Sub
 
     ''' <summary>
@@ -326,7 +326,7 @@ Public Class RegistoComportamentoAluno
 
         If notificaDirecao Then
             ' The name is looked up from Fk_Professor.
-            Dim nomeAluno As String = (New InovarServices.EnsinoBasico.ProfessorService).DaNomeReduzidoProfessorOuGera(_comportamento.Fk_Professor, True)
+            Dim nomeProfessor As String = (New InovarServices.EnsinoBasico.ProfessorService).DaNomeReduzidoProfessorOuGera(_comportamento.Fk_Professor, True)
             dadosMailDirecao = New InovarServices.GLOBAL_.DTOComportamentoEmailDirecao() With _
                                                     {.CComportamento = _cComportamento,
                                                      .Comportamento = _comportamento.Comportamento,
@@ -345,7 +345,7 @@ Public Class RegistoComportamentoAluno
                                                                    .NomeDisciplina = _comportamento.Nome_Disciplina,
                                                                    .PkMatricula = _comportamento.Fk_Matricula,
                                                                    .PkTurma = _pkTurma,
-                                                     .NomeUser = nomeAluno,
+                                                     .NomeUser = nomeProfessor,
                                                                  .AppItem = _comportamento.AppItem,
                                                                  .PkProfessor = _comportamento.Fk_Professor
                                                                    }
@@ -520,7 +520,7 @@ Public Class RegistoComportamentoAluno
                 Else
                     lblDescricao.Visible = False
                     pictGrau.Visible = True
-                    Select Case CInteger(grau.Grau)
+                    Select Case grau.Grau
                         Case 1
                             pictGrau.BackColor = System.Drawing.Color.LightSteelBlue
                         Case 2

@@ -542,19 +542,19 @@ Public Module UiExtensions
     ''' <remarks></remarks>
     <System.Runtime.CompilerServices.Extension()>
     Public Sub TrySetAutoDropDownWidth(cmb As ComboBox, maxWidth As Integer)
-        Dim arraText As DataTable = TryCast(cmb.DataSource, DataTable)
+        Dim dt As DataTable = TryCast(cmb.DataSource, DataTable)
 
-        If arraText Is Nothing Then
-            arraText = TryCast(cmb.DataSource, DataView)?.ToTable
+        If dt Is Nothing Then
+            dt = TryCast(cmb.DataSource, DataView)?.ToTable
         End If
 
-        If arraText Is Nothing Then
+        If dt Is Nothing Then
             Return
         End If
 
         Dim columnWidth As Integer = 0
 
-        For Each r As DataRow In arraText.Rows
+        For Each r As DataRow In dt.Rows
             ' The longest trimmed display text sets the width. The scan stops once a text of 170
             ' or more characters is found.
             Dim s As String = r(cmb.DisplayMember).ToString().Trim()

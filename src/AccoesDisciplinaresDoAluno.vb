@@ -118,7 +118,6 @@ Public Class AccoesDisciplinaresDoAluno
 	End Sub
 
 	Private Sub Delete()
-		Dim sGestor As New AccoesDisciplinaresService
 		Dim AD As DTOAcaoDisciplinar = CType(DGV.CurrentRow.Tag, DTOAcaoDisciplinar)
 		sGestor.ApagaRegistoDisciplinar(AD.PK_RegistoDisciplinar, Extensions.UI.General.GetCallerIP(Me), _appConfig.User_Nome)
 		DGV.Rows.Remove(DGV.CurrentRow)

@@ -183,7 +183,6 @@ Public Class DataGridViewStyler
     End Sub
 
     Public Shared Sub TextoCorVerdeEbold(ByVal dg As DataGridView, ByVal col As DataGridViewTextBoxColumn)
-        Dim styCol = New DataGridViewCellStyle()
         LastRow(dg).Cells(col.Name).Style.ForeColor = Drawing.Color.Green
         LastRow(dg).Cells(col.Name).Style.Font = New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
 
@@ -191,7 +190,6 @@ Public Class DataGridViewStyler
     End Sub
 
     Public Shared Sub TextoBold(ByVal dg As DataGridView, ByVal col As DataGridViewTextBoxColumn)
-        Dim styCol = New DataGridViewCellStyle()
         LastRow(dg).Cells(col.Name).Style.Font = New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
 
 

@@ -94,9 +94,7 @@ Public Class JInsereData
 
         If NovaDataEvent IsNot Nothing Then
 
-            Dim ell As [Delegate]() = NovaDataEvent.GetInvocationList
-
-            For Each del As [Delegate] In ell
+            For Each del As [Delegate] In NovaDataEvent.GetInvocationList
                 RemoveHandler Me.NovaData, CType(del, NovaDataEventHandler)
             Next
 

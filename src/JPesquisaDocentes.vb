@@ -13,8 +13,7 @@ Public Class JPesquisaDocentes
 
         OnConfirmAction = onConfirm
 
-        Dim wndName As String = "Pesquisa de docentes"
-        Me.Text = wndName
+        Me.Text = "Pesquisa de docentes"
 
         ' The control's own confirm goes through ConfirmAdicionar, so its warning and closing
         ' match the Ok button.

@@ -319,7 +319,6 @@ Public Class JRegistoAcaoDisciplinarComportamento
             'Ler as bytes
             fs = New FileStream(strFilePath, FileMode.Open, FileAccess.Read)
             FI = New FileInfo(strFilePath)
-            ReDim bytesA(CInteger(FI.Length))
             bytesA = New BinaryReader(fs).ReadBytes(CInteger(FI.Length))
             fs.Close()
 
@@ -476,8 +475,7 @@ Public Class JRegistoAcaoDisciplinarComportamento
     Private Sub SaveComportamentos(pkRegisto As Integer)
         ' The full current set of linked behaviour keys is sent, and it may be empty.
         Dim pkComportamentos As IEnumerable(Of Integer) = _comportamentos.Select(Function(x) x.Pk_MatriculaComportamentoAluno)
-        Dim service As New AccoesDisciplinaresService
-        service.UpdateComportamentosRegistoDisciplinar(pkComportamentos, pkRegisto)
+        _service.UpdateComportamentosRegistoDisciplinar(pkComportamentos, pkRegisto)
     End Sub
     Private Sub GetComportamentos()
         Dim temp As List(Of DALDTOs.DTOComportamentoAluno) = New ComportamentoAlunoService().GetComportamentosAcaoDisciplinar(_pkregistodisciplinar)
